@@ -49,8 +49,7 @@ Public Class frm_menu
         For Each c In Me.Controls
             If TypeOf c Is TextBox And Microsoft.VisualBasic.Left(c.Name, 3) = "tbx" Then
                 Debug.Print(c.Text)
-                ' CInt rounds to even, so "12.5" counts as 12.
-                totaltextboxvalue = CInt(c.Text)
+                totaltextboxvalue = CDbl(c.Text)
                 actualtotalpercent += totaltextboxvalue
             End If
         Next
@@ -111,7 +110,7 @@ Public Class frm_menu
                 If TypeOf lbldirectory Is TextBox And Not Microsoft.VisualBasic.Left(lbldirectory.Name, 3) = "tbx" Then
                     Dim counter As Integer = 1
                     Dim counter2 As Integer = 0
-                    If lbldirectory.Text = "0" Then
+                    If lbldirectory.Text = "0" Or lbldirectory.Text = "" Then
                     Else
                         Dim InboxCount As Double
                         InboxCount = Inbox.Items.Count
@@ -125,7 +124,7 @@ Public Class frm_menu
                         'now round the divide value!!! ex 6,4 to 6 and 6,5 to 7
                         DivideMails = Math.Round(DivideMails)
                         'if the divide value is not the same as the divided mailbox value, then take -1.
-                        If Microsoft.VisualBasic.Left(DivideMails.ToString(), 1) > Microsoft.VisualBasic.Left(divvalue, 1) Then
+                        If DivideMails > CDbl(divvalue) Then
                             DivideMails = DivideMails - 1
                         End If
                         'get for every userdirectory its new directory

@@ -75,4 +75,74 @@ Public Class FrmMenuTests
         Assert.False(menu.Controls("ProgressBar1").Visible)
         Assert.Equal(51 + 5 * 15, menu.Controls("btn_calculate").Top)
     End Sub
+
+    <Fact>
+    Public Sub Calculate_TurnsPercentsIntoCountsAndShowsDivide()
+        Dim menu As Form = Start(200, "Ann", "Bob", "Cid")
+        Type(menu, "tbxAnn", "12.5", "tbxBob", "12.5", "tbxCid", "75")
+        Assert.Equal("", Click(menu, "btn_calculate"))
+        Assert.Equal({"25", "25", "150"}, {menu.Controls("Ann").Text, menu.Controls("Bob").Text, menu.Controls("Cid").Text})
+        Assert.Equal("200", menu.Controls("lbl_total").Text)
+        Assert.True(menu.Controls("Button1").Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Calculate_AsksForHandEditsWhenTheCountsMissTheTotal()
+        Dim menu As Form = Start(10, "Ann", "Bob", "Cid")
+        Type(menu, "tbxAnn", "33", "tbxBob", "33", "tbxCid", "33")
+        Assert.StartsWith("The calculated number of mails to divide is not the same", Click(menu, "btn_calculate"))
+        Assert.Equal("9", menu.Controls("lbl_total").Text)
+        Assert.False(menu.Controls("Button1").Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Calculate_SaysNothingToDivideOnAnEmptyInbox()
+        Dim menu As Form = Start(0, "Ann")
+        Type(menu, "tbxAnn", "100")
+        Assert.Equal("Nothing to divide!!", Click(menu, "btn_calculate"))
+        Assert.False(menu.Controls("Button1").Visible)
+    End Sub
+
+    <Fact>
+    Public Sub ReCalculate_ShowsDivideWhenHandEditedCountsMatchTheTotal()
+        Dim menu As Form = Start(190, "Ann", "Bob", "Cid")
+        Type(menu, "Ann", "", "Bob", "20", "Cid", "169")
+        Assert.Equal("", Click(menu, "Button2"))
+        Assert.False(menu.Controls("Button1").Visible)
+        Type(menu, "Cid", "170")
+        Assert.Equal("", Click(menu, "Button2"))
+        Assert.Equal("190", menu.Controls("lbl_total").Text)
+        Assert.True(menu.Controls("Button1").Visible)
+    End Sub
+
+    <Fact>
+    Public Sub ReCalculate_RefusesNonNumericCounts()
+        Dim menu As Form = Start(10, "Ann")
+        Type(menu, "Ann", "ten")
+        Assert.Equal("Only numeric values are allowed in these textboxes.", Click(menu, "Button2"))
+        Assert.False(menu.Controls("Button1").Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Divide_MovesEachUsersCountAndCloses()
+        Dim menu As Form = Start(190, "Ann", "Bob", "Cid")
+        Type(menu, "Ann", "", "Bob", "20", "Cid", "170")
+        Click(menu, "Button2")
+        Assert.Equal("190 Mails have been divided to the selected users.", Click(menu, "Button1"))
+        Assert.Equal({0, 20, 170, 0}, {Mails("Users/Ann"), Mails("Users/Bob"), Mails("Users/Cid"), Mails("Inbox")})
+        Assert.True(menu.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub Divide_ShowsACriticalMessageForAUserWithNoFolder()
+        Dim menu As Form = Start(10, "Ann", "Bob")
+        Directory.Delete(Path.Combine(MailBox, "Users", "Bob"))
+        Type(menu, "Ann", "4", "Bob", "6")
+        Click(menu, "Button2")
+        Dim critical As Boolean
+        Assert.Equal("The attempted operation failed. An object could not be found.", Click(menu, "Button1", critical))
+        Assert.True(critical)
+        Assert.Equal({4, 6}, {Mails("Users/Ann"), Mails("Inbox")})
+        Assert.False(menu.IsDisposed)
+    End Sub
 End Class
