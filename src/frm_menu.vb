@@ -49,6 +49,10 @@ Public Class frm_menu
         For Each c In Me.Controls
             If TypeOf c Is TextBox And Microsoft.VisualBasic.Left(c.Name, 3) = "tbx" Then
                 Debug.Print(c.Text)
+                If Not IsNumeric(c.Text) Then
+                    MsgBox("Only numeric values are allowed in these textboxes.")
+                    Exit Sub
+                End If
                 totaltextboxvalue = CDbl(c.Text)
                 actualtotalpercent += totaltextboxvalue
             End If

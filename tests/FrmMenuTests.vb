@@ -39,8 +39,11 @@ Public Class FrmMenuTests
                                    box.Close()
                                End Sub
         timer.Start()
-        CType(menu.Controls(button), Button).PerformClick()
-        timer.Dispose()
+        Try
+            CType(menu.Controls(button), Button).PerformClick()
+        Finally
+            timer.Dispose()
+        End Try
         critical = isCritical
         Return shown
     End Function
@@ -100,6 +103,15 @@ Public Class FrmMenuTests
         Dim menu As Form = Start(0, "Ann")
         Type(menu, "tbxAnn", "100")
         Assert.Equal("Nothing to divide!!", Click(menu, "btn_calculate"))
+        Assert.False(menu.Controls("Button1").Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Calculate_RefusesAnEmptyPercent()
+        Dim menu As Form = Start(10, "Ann", "Bob")
+        Type(menu, "tbxAnn", "", "tbxBob", "100")
+        Assert.Equal("Only numeric values are allowed in these textboxes.", Click(menu, "btn_calculate"))
+        Assert.Equal({"0", "0"}, {menu.Controls("Ann").Text, menu.Controls("Bob").Text})
         Assert.False(menu.Controls("Button1").Visible)
     End Sub
 
