@@ -42,9 +42,9 @@ Public Class frm_menu
 
     Private Sub btn_calculate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_calculate.Click
         Dim actualtotalpercent As Double
-        Dim deblocal As Double = 0
+        Dim total As Double = 0
         Dim c As Control
-        Dim yes As Double
+        Dim totalmails As Double
         Dim totaltextboxvalue As Double
         For Each c In Me.Controls
             If TypeOf c Is TextBox And Microsoft.VisualBasic.Left(c.Name, 3) = "tbx" Then
@@ -58,26 +58,26 @@ Public Class frm_menu
             End If
         Next
 
-        yes = CDbl(lbl_total_mails.Text)
-        If yes = 0 Then
+        totalmails = CDbl(lbl_total_mails.Text)
+        If totalmails = 0 Then
             MsgBox("Nothing to divide!!")
             Exit Sub
         End If
         ' This gives mails per percent point. For 200 mails and percents summing to 100, it is 2,
         ' so a 30% user gets 60.
-        Dim amplification As Double = yes / actualtotalpercent
+        Dim amplification As Double = totalmails / actualtotalpercent
         For Each c In Me.Controls
             If TypeOf c Is TextBox And Not Microsoft.VisualBasic.Left(c.Name, 3) = "tbx" Then
                 Dim name As String = c.Name
                 Dim controlname As String = "tbx" & name
                 ' Each count box named X needs a percent box named "tbx" & X, or this line fails.
-                Dim controltext As Double = CDbl(Me.Controls.Item(controlname).Text)
-                Dim newnewvalue As Double = Math.Round(controltext * amplification)
-                c.Text = newnewvalue
-                deblocal += newnewvalue
+                Dim percent As Double = CDbl(Me.Controls.Item(controlname).Text)
+                Dim newvalue As Double = Math.Round(percent * amplification)
+                c.Text = newvalue
+                total += newvalue
             End If
         Next
-        lbl_total.Text = deblocal.ToString
+        lbl_total.Text = total.ToString
         ' Per-user rounding can miss the total. For example, three users at 33% of 100 mails get
         ' 33 each, which sums to 99, and Divide stays hidden.
         If lbl_total.Text = lbl_total_mails.Text Then
