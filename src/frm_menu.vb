@@ -45,7 +45,6 @@ Public Class frm_menu
         Dim total As Double = 0
         Dim c As Control
         Dim totalmails As Double
-        Dim totaltextboxvalue As Double
         For Each c In Me.Controls
             If TypeOf c Is TextBox And Microsoft.VisualBasic.Left(c.Name, 3) = "tbx" Then
                 Debug.Print(c.Text)
@@ -53,8 +52,7 @@ Public Class frm_menu
                     MsgBox("Only numeric values are allowed in these textboxes.")
                     Exit Sub
                 End If
-                totaltextboxvalue = CDbl(c.Text)
-                actualtotalpercent += totaltextboxvalue
+                actualtotalpercent += CDbl(c.Text)
             End If
         Next
 
@@ -68,8 +66,7 @@ Public Class frm_menu
         Dim amplification As Double = totalmails / actualtotalpercent
         For Each c In Me.Controls
             If TypeOf c Is TextBox And Not Microsoft.VisualBasic.Left(c.Name, 3) = "tbx" Then
-                Dim name As String = c.Name
-                Dim controlname As String = "tbx" & name
+                Dim controlname As String = "tbx" & c.Name
                 ' Each count box named X needs a percent box named "tbx" & X, or this line fails.
                 Dim percent As Double = CDbl(Me.Controls.Item(controlname).Text)
                 Dim newvalue As Double = Math.Round(percent * amplification)
@@ -121,14 +118,14 @@ Public Class frm_menu
                         ' An empty inbox leaves the whole handler without a message or closing the
                         ' form.
                         If InboxCount = 0 Then Exit Sub
-                        Dim newdirectory As String = lbldirectory.Name.ToString
+                        Dim newdirectory As String = lbldirectory.Name
                         Dim DivideValue As Double = CInt(lbldirectory.Text)
                         Dim DivideMails As Double = InboxCount / DivideValue
-                        Dim divvalue As String = DivideMails.ToString
+                        Dim divvalue As Double = DivideMails
                         'now round the divide value!!! ex 6,4 to 6 and 6,5 to 7
                         DivideMails = Math.Round(DivideMails)
                         'if the divide value is not the same as the divided mailbox value, then take -1.
-                        If DivideMails > CDbl(divvalue) Then
+                        If DivideMails > divvalue Then
                             DivideMails = DivideMails - 1
                         End If
                         'get for every userdirectory its new directory
