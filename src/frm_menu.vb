@@ -92,7 +92,7 @@ Public Class frm_menu
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Application = PririLin.Connect.applicationObject
         Try
-            Dim lbldirectory As Control
+            Dim countbox As Control
             Dim Folder As Outlook.MAPIFolder
             Dim NewFolder As Outlook.MAPIFolder
 
@@ -106,20 +106,20 @@ Public Class frm_menu
             Folder = NewMailBox.Folders("Users")
             Inbox = NewMailBox.Folders("Inbox")
             ProgressBar1.Visible = True
-            For Each lbldirectory In Me.Controls
+            For Each countbox In Me.Controls
                 'move each directory textbox value to each specific folder!
-                If TypeOf lbldirectory Is TextBox And Not Microsoft.VisualBasic.Left(lbldirectory.Name, 3) = "tbx" Then
+                If TypeOf countbox Is TextBox And Not Microsoft.VisualBasic.Left(countbox.Name, 3) = "tbx" Then
                     Dim counter As Integer = 1
                     Dim counter2 As Integer = 0
-                    If lbldirectory.Text = "0" Or lbldirectory.Text = "" Then
+                    If countbox.Text = "0" Or countbox.Text = "" Then
                     Else
                         Dim InboxCount As Double
                         InboxCount = Inbox.Items.Count
                         ' An empty inbox leaves the whole handler without a message or closing the
                         ' form.
                         If InboxCount = 0 Then Exit Sub
-                        Dim newdirectory As String = lbldirectory.Name
-                        Dim DivideValue As Double = CInt(lbldirectory.Text)
+                        Dim newdirectory As String = countbox.Name
+                        Dim DivideValue As Double = CInt(countbox.Text)
                         Dim DivideMails As Double = InboxCount / DivideValue
                         Dim divvalue As Double = DivideMails
                         'now round the divide value!!! ex 6,4 to 6 and 6,5 to 7
